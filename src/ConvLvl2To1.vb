@@ -56,8 +56,8 @@ Public Class ConvLvl2To1
         s = ""
         sPrj = ""
         Base.GetProjectDirs(ProjectAppDir, ProjectLngDir)
-        ' Cuts off the executable name, leaving its folder without a trailing backslash.
-        sAppDir = sAppDir.Substring(0, sAppDir.LastIndexOf("\"))
+        ' Cuts off the executable name, leaving its folder without a trailing separator.
+        sAppDir = sAppDir.Substring(0, sAppDir.LastIndexOf(IO.Path.DirectorySeparatorChar))
         For Each arg As String In Base.GetCommandLineArgs
             ' An argument ending in a quote is read as a directory. It replaces the program folder
             ' only if it exists.
