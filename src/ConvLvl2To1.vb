@@ -270,7 +270,7 @@ Public Class ConvLvl2To1
 
         If IsGedThere() Then
             InitReadGed()
-            If sTag2.Length = 0 OrElse iAnz1 = 0 Then
+            If txtLvl2.Text.Length = 0 OrElse iAnz1 = 0 Then
                 WriteTss(lMs(19)) : Exit Sub
             End If
             ReadGedData()
@@ -570,7 +570,7 @@ Public Class ConvLvl2To1
     End Sub
     Private Sub WriteOutLT(sTxt As String)
         WriteTss(sTxt)
-        If sTxt Like "[!?|$]*" Then sTxt.Substring(1)
+        If sTxt Like "[?!|$]*" Then sTxt = sTxt.Substring(1)
         Try
             oFiLog.WriteLine(sTxt)
         Catch ex As Exception
