@@ -20,6 +20,20 @@ Public Class FormTests
         Return oForm
     End Function
 
+    ''' <summary>
+    ''' Writes tree.ged, opens the form with it and the tags as saved values, and clicks Start.
+    ''' </summary>
+    Private Function RunStart(sGedLines() As String, sLvl1 As String, sSel As String) As Global.ConvLvl2To1.ConvLvl2To1
+        IO.File.WriteAllLines(GedFile("tree.ged"), sGedLines)
+        Dim f = OpenForm("// ini¤" & GedFile("tree.ged") & "¤" & sLvl1 & "¤SOUR¤" & sSel)
+        f.cmdStart.PerformClick()
+        Return f
+    End Function
+
+    Private Function GedFile(sName As String) As String
+        Return IO.Path.Combine(sDir, sName)
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         If oForm IsNot Nothing Then oForm.Dispose()
         IO.Directory.Delete(sDir, True)
@@ -38,5 +52,72 @@ Public Class FormTests
         Assert.Equal("NOTE", f.txtLvl2.Text)
         Assert.True(f.rdbSelFam.Checked)
         Assert.True(f.cmdStart.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub StartMovesLevel2StructuresOfIndiRecords()
+        Dim f = RunStart({"0 HEAD", "0 @I1@ INDI", "1 NAME Hans /Miller/", "1 BIRT", "2 DATE 1 JAN 1900",
+                          "2 SOUR @S1@", "3 PAGE 12", "4 CONT p", "2 PLAC Berlin", "1 OCCU Farmer", "2 SOUR @S3@",
+                          "1 DEAT", "2 SOUR @S2@", "0 @I2@ INDI", "1 NAME Eva", "0 TRLR"}, "BIRT;DEAT", "10")
+        Dim sNew() As String = IO.File.ReadAllLines(GedFile("tree_2t1.ged"))
+        Assert.Equal("0 HEAD", sNew(0))
+        Assert.StartsWith("1 NOTE modified by ""GSP Special - ConvLvl2To1 V 1.0.5  -  not licensed""", sNew(1))
+        Assert.StartsWith("2 CONT from original file """ & GedFile("tree.ged") & """ dated: ", sNew(2))
+        Assert.Equal({"0 @I1@ INDI", "1 NAME Hans /Miller/", "1 BIRT", "2 DATE 1 JAN 1900", "2 PLAC Berlin",
+                      "1 OCCU Farmer", "2 SOUR @S3@", "1 DEAT", "1 SOUR @S1@", "2 PAGE 12", "3 CONT p", "1 SOUR @S2@",
+                      "0 @I2@ INDI", "1 NAME Eva", "0 TRLR"}, sNew.Skip(3).ToArray())
+        Dim sLog() As String = IO.File.ReadAllLines(GedFile("tree_2t1.log"))
+        Assert.Contains("     2:  @I1@  ->  [Hans /Miller/]", sLog)
+        Assert.DoesNotContain(sLog, Function(s) s.Contains("@I2@"))
+        Assert.Equal("Conversion completed - 2 Structures moved", f.tssLabel.Text.Trim)
+    End Sub
+
+    <Fact>
+    Public Sub StartInFamRunChangesOnlyFamRecords()
+        RunStart({"0 HEAD", "0 @I1@ INDI", "1 BIRT", "2 SOUR @S1@", "0 @F1@ FAM", "1 MARR", "2 SOUR @S2@",
+                  "3 PAGE 5", "1 HUSB @I1@", "0 TRLR"}, "BIRT;MARR", "01")
+        Assert.Equal({"0 @I1@ INDI", "1 BIRT", "2 SOUR @S1@", "0 @F1@ FAM", "1 MARR", "1 HUSB @I1@", "1 SOUR @S2@",
+                      "2 PAGE 5", "0 TRLR"}, IO.File.ReadAllLines(GedFile("tree_2t1.ged")).Skip(3).ToArray())
+        Assert.Contains("     1:  @F1@", IO.File.ReadAllLines(GedFile("tree_2t1.log")))
+    End Sub
+
+    <Fact>
+    Public Sub StartKeepsARecordLongerThanTheBufferWhole()
+        Dim sRec As New List(Of String) From {"0 @I1@ INDI"}
+        For i As Integer = 1 To 70
+            sRec.Add("1 NOTE line " & i)
+        Next
+        sRec.AddRange({"1 BIRT", "2 SOUR @S1@", "1 DEAT"})
+        RunStart({"0 HEAD"}.Concat(sRec).Concat({"0 TRLR"}).ToArray(), "BIRT", "10")
+        Assert.Equal(sRec.Take(72).Concat({"1 DEAT", "1 SOUR @S1@", "0 TRLR"}),
+                     IO.File.ReadAllLines(GedFile("tree_2t1.ged")).Skip(3))
+    End Sub
+
+    <Fact>
+    Public Sub StartStopsOnBadInputOrDefinition()
+        Dim f = RunStart({"0 @I1@ INDI", "0 TRLR"}, "BIRT", "10")
+        Assert.False(IO.File.Exists(GedFile("tree_2t1.ged")))
+        Assert.Equal("""0 HEAD"" line missing -> file """, IO.File.ReadAllLines(GedFile("tree_2t1.log")).Last)
+
+        IO.File.WriteAllText(GedFile("tree.ged"), "")
+        f.cmdStart.PerformClick()
+        Assert.Equal(" no data found in ged-file", IO.File.ReadAllLines(GedFile("tree_2t1.log")).Last)
+
+        IO.File.WriteAllLines(GedFile("tree.ged"), {"0 HEAD", "1 SOUR X", "bad line here", "0 TRLR"})
+        f.cmdStart.PerformClick()
+        Dim sMsg As String = "Line nbr. 3 ""bad line h.."" -> digit + tag faulty"
+        Assert.Equal(sMsg, f.tssLabel.Text.Trim)
+        Dim sLog() As String = IO.File.ReadAllLines(GedFile("tree_2t1.log"))
+        Assert.Equal(sMsg, sLog.Last)
+        Assert.DoesNotContain(sLog, Function(s) s.Contains("Conversion completed"))
+
+        f.txtLvl2.Text = ""
+        f.cmdStart.PerformClick()
+        Assert.Equal("Definition of tags incomplete", f.tssLabel.Text.Trim)
+
+        f.txtLvl2.Text = "SOUR"
+        IO.File.Delete(GedFile("tree.ged"))
+        f.cmdStart.PerformClick()
+        Assert.Equal("ged-file not found - please correct", f.tssLabel.Text.Trim)
     End Sub
 End Class
