@@ -120,4 +120,51 @@ Public Class FormTests
         f.cmdStart.PerformClick()
         Assert.Equal("ged-file not found - please correct", f.tssLabel.Text.Trim)
     End Sub
+
+    <Fact>
+    Public Sub NewResetsFieldsAndStatus()
+        Dim f = RunStart({"0 HEAD", "0 TRLR"}, "BIRT", "01")
+        Assert.NotEqual("", f.tssLabel.Text)
+        f.cmdNeu.PerformClick()
+        Assert.Equal("", f.txtGedDatei.Text)
+        Assert.Equal("", f.txtLvl1.Text)
+        Assert.Equal("SOUR", f.txtLvl2.Text)
+        Assert.True(f.rdbSelIndi.Checked)
+        Assert.False(f.rdbSelFam.Checked)
+        Assert.Equal("", f.tssLabel.Text)
+    End Sub
+
+    <Fact>
+    Public Sub TagFieldsFilterKeysAndMarkShortTags()
+        Dim f = OpenForm("")
+        Dim onKeyPress = GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Dim refused = Function(txt As TextBox, c As Char)
+                          Dim e As New KeyPressEventArgs(c)
+                          onKeyPress.Invoke(txt, {e})
+                          Return e.Handled
+                      End Function
+        For Each c As Char In "AZ09_;" & ChrW(8)
+            Assert.False(refused(f.txtLvl1, c), c)
+        Next
+        For Each c As Char In "az -@"
+            Assert.True(refused(f.txtLvl1, c), c)
+        Next
+        Assert.False(refused(f.txtLvl2, "S"c))
+        Assert.True(refused(f.txtLvl2, ";"c))
+
+        f.txtLvl1.Text = "BI"
+        Assert.Equal(Color.Pink, f.txtLvl1.BackColor)
+        f.txtLvl1.Text = "BIR"
+        Assert.Equal(SystemColors.Window, f.txtLvl1.BackColor)
+        f.txtLvl2.Text = "SO"
+        Assert.Equal(Color.Pink, f.txtLvl2.BackColor)
+    End Sub
+
+    <Fact>
+    Public Sub HelpWithoutPdfShowsWhereItWasLookedFor()
+        Dim f = OpenForm("")
+        f.cmdHilfe.PerformClick()
+        Assert.Equal(sDir & "\GedcomSerPro\ConvLvl2To1_e.pdf not found", f.tssLabel.Text.Trim)
+        Assert.Equal(Color.Red, f.tssLabel.ForeColor)
+    End Sub
 End Class
