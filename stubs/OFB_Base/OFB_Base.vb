@@ -101,7 +101,7 @@ Public Class OFB_Base
     Public Function CheckAndConvert2Utf8N(sFile As String, boConvert As Boolean) As Boolean
         Dim b() As Byte = IO.File.ReadAllBytes(sFile)
         If b.Length > 2 AndAlso b(0) = &HEF AndAlso b(1) = &HBB AndAlso b(2) = &HBF Then Return True
-        Dim s() As String = IO.File.ReadAllLines(sFile, System.Text.Encoding.Default)
+        Dim s() As String = System.Text.Encoding.Default.GetString(b).Split(ChrW(10))
         For i As Integer = 1 To s.Length - 1
             Dim sLine As String = s(i).Trim
             If sLine.StartsWith("0 ") Then Exit For
