@@ -14,7 +14,7 @@ Public Class FormTests
     ''' Opens the form as the program does, with sIni as the saved line of its ini file.
     ''' </summary>
     Private Function OpenForm(sIni As String) As Global.ConvLvl2To1.ConvLvl2To1
-        IO.File.WriteAllText(IO.Path.Combine(sDir, "GedcomSerPro", "ConvLvl2To1.ini"), sIni & vbNewLine)
+        IO.File.WriteAllText(IO.Path.Combine(sDir, "GedcomSerPro", "ConvLvl2To1.ini"), sIni & vbNewLine, System.Text.Encoding.Default)
         oForm = New Global.ConvLvl2To1.ConvLvl2To1
         oForm.Show()
         Return oForm
@@ -41,7 +41,7 @@ Public Class FormTests
 
     <Fact>
     Public Sub StartsWithLicenceTextVersionAndSavedValues()
-        Dim sGed As String = IO.Path.Combine(sDir, "tree.ged")
+        Dim sGed As String = GedFile("tree.ged")
         IO.File.WriteAllText(sGed, "0 HEAD" & vbNewLine & "0 TRLR" & vbNewLine)
         Dim f = OpenForm("// ini¤" & sGed & "¤BIRT;DEAT¤NOTE¤01")
         Assert.EndsWith("  -  not licensed", f.Text)
