@@ -130,7 +130,7 @@ Public Class ConvLvl2To1
     Private Sub TransIniData(ByVal sTxt As String)
         If sTxt.Length = 0 Then InitFormData() : Exit Sub
         Dim s() As String = (sTxt & "¤¤¤¤").Split("¤")
-        txtGedDatei.Text = fileLade.FileName
+        txtGedDatei.Text = s(1)
         sGedFiNaO = s(1) : GedFileInit()
         txtLvl1.Text = s(2)
         txtLvl2.Text = s(3)
@@ -280,8 +280,8 @@ Public Class ConvLvl2To1
     Private Sub GedFileInit()
         ' Example: "D:\Fam\Tree.GED" gives "d:\fam\tree_2t1.ged" and "d:\fam\tree_2t1.log". The
         ' path is lowercased first, so ".GED" is found as well.
-        sGedFiNaN = sGedFiNaO.ToLower.Replace(".ged", "_2t1.ged")
-        sFiLog = sGedFiNaO.ToLower.Replace(".ged", "_2t1.log")
+        sGedFiNaN = System.Text.RegularExpressions.Regex.Replace(sGedFiNaO.ToLower, "\.ged$", "_2t1.ged")
+        sFiLog = System.Text.RegularExpressions.Regex.Replace(sGedFiNaO.ToLower, "\.ged$", "_2t1.log")
 
         lblGedFileNew.Text = sGedFiNaN
         cmdStart.Enabled = True

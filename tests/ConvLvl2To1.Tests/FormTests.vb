@@ -41,17 +41,24 @@ Public Class FormTests
 
     <Fact>
     Public Sub StartsWithLicenceTextVersionAndSavedValues()
-        Dim sGed As String = GedFile("tree.ged")
+        Dim sGed As String = GedFile(IO.Path.Combine("old.ged", "tree.ged"))
+        IO.Directory.CreateDirectory(GedFile("old.ged"))
         IO.File.WriteAllText(sGed, "0 HEAD" & vbNewLine & "0 TRLR" & vbNewLine)
         Dim f = OpenForm("// ini¤" & sGed & "¤BIRT;DEAT¤NOTE¤01")
         Assert.EndsWith("  -  not licensed", f.Text)
         Assert.Equal("Version: 1.0.5", f.lblVersion.Text)
         Assert.Equal(sGed, f.txtGedDatei.Text)
-        Assert.Equal(IO.Path.Combine(sDir, "tree_2t1.ged"), f.lblGedFileNew.Text)
+        Assert.Equal(GedFile(IO.Path.Combine("old.ged", "tree_2t1.ged")), f.lblGedFileNew.Text)
         Assert.Equal("BIRT;DEAT", f.txtLvl1.Text)
         Assert.Equal("NOTE", f.txtLvl2.Text)
         Assert.True(f.rdbSelFam.Checked)
         Assert.True(f.cmdStart.Enabled)
+
+        f.Dispose()
+        IO.File.Delete(sGed)
+        f = OpenForm("// ini¤" & sGed & "¤BIRT;DEAT¤NOTE¤01")
+        Assert.Equal(sGed, f.txtGedDatei.Text)
+        Assert.False(f.cmdStart.Enabled)
     End Sub
 
     <Fact>
