@@ -314,7 +314,7 @@ Public Class ConvLvl2To1
     ''' Typed keys allowed are backspace, digits, ";", A to Z and "_". Lowercase is refused, and tag
     ''' matching is case-sensitive. Only typed keys are filtered, not pasted text.
     ''' </summary>
-    Private Sub TxtLv1_TextChanged(sender As Object, e As KeyPressEventArgs) Handles txtLvl1.KeyPress
+    Private Sub TxtLvl1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtLvl1.KeyPress
         Dim asc As Integer = Microsoft.VisualBasic.Asc(e.KeyChar)
         If asc <> 8 Then
             If asc < 48 OrElse asc > 57 Then        'Zifferneingabe
@@ -330,7 +330,7 @@ Public Class ConvLvl2To1
     ''' <summary>
     ''' Same filter without ";", so only one level-2 tag can be typed.
     ''' </summary>
-    Private Sub TxtLv2_TextChanged(sender As Object, e As KeyPressEventArgs) Handles txtLvl2.KeyPress
+    Private Sub TxtLvl2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtLvl2.KeyPress
         Dim asc As Integer = Microsoft.VisualBasic.Asc(e.KeyChar)
         If asc <> 8 Then
             If asc < 48 OrElse asc > 57 Then        'Zifferneingabe
